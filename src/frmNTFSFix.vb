@@ -378,7 +378,7 @@ Public Class frmNTFSFix
     End Sub
 
     Private Sub fillSelection()
-        folderCount = 1
+        folderCount = 0
         Me.tvSelection.Nodes.Clear()
         Dim str As String
         Dim fname As String
@@ -437,8 +437,7 @@ Public Class frmNTFSFix
                 Exit Sub
             End If
             Me.lblProgress.Text = intPassCount & " Succeeded, " & intFailCount & " Failed"
-            ' folderCount is one more than the number of folders, so 3 done of 4 shows (3 / 5) *
-            ' 100 = 60. The bar is set to 100 once the loop ends.
+            ' folderCount is the number of folders, so the bar reaches 100 with the last one.
             Me.ProgressBar1.Value = ((intFailCount + intPassCount) / folderCount) * 100
 
         Next
@@ -466,7 +465,7 @@ Public Class frmNTFSFix
             tvSelection.SelectedNode = nod
             j = p.GetUpperBound(0) + 1
         Next nod2
-        Dim path As String
+        Dim path As String = nod.Text
         Try
             If Me.optReplace.Checked Then
                 ' The third argument is True only in replace mode, which the start page describes

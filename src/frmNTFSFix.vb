@@ -512,18 +512,20 @@ Public Class frmNTFSFix
         Try
             ' This finds the Partitions entry whose nCName matches the default naming context and
             ' reads its nETBIOSName.
-            Dim rootDSE As New System.DirectoryServices.DirectoryEntry("LDAP://RootDSE")
-            Dim deForest As New System.DirectoryServices.DirectoryEntry()
-            Dim deContainer As New System.DirectoryServices.DirectoryEntry
-            deContainer.Path = "LDAP://CN=Partitions,CN=Configuration," & rootDSE.Properties("defaultNamingContext").Value
-            Dim deChild As DirectoryEntry
-            For Each deChild In deContainer.Children
-                If deChild.Properties.Contains("nETBIOSName") Then
-                    If deChild.Properties("nCName").Value.ToString.ToLower = rootDSE.Properties("defaultNamingContext").Value.ToString.ToLower Then
-                        netBIOSDomainName = deChild.Properties("nETBIOSName").Value
+            Using rootDSE As New System.DirectoryServices.DirectoryEntry("LDAP://RootDSE"),
+                  deForest As New System.DirectoryServices.DirectoryEntry(),
+                  deContainer As New System.DirectoryServices.DirectoryEntry
+                deContainer.Path = "LDAP://CN=Partitions,CN=Configuration," & rootDSE.Properties("defaultNamingContext").Value
+                Dim deChild As DirectoryEntry
+                For Each deChild In deContainer.Children
+                    If deChild.Properties.Contains("nETBIOSName") Then
+                        If deChild.Properties("nCName").Value.ToString.ToLower = rootDSE.Properties("defaultNamingContext").Value.ToString.ToLower Then
+                            netBIOSDomainName = deChild.Properties("nETBIOSName").Value
+                        End If
                     End If
-                End If
-            Next
+                    deChild.Dispose()
+                Next
+            End Using
         Catch ex As Exception
             ' Any directory failure leaves the name empty, which selects the local-account
             ' defaults.

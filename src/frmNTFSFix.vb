@@ -513,7 +513,6 @@ Public Class frmNTFSFix
             ' This finds the Partitions entry whose nCName matches the default naming context and
             ' reads its nETBIOSName.
             Using rootDSE As New System.DirectoryServices.DirectoryEntry("LDAP://RootDSE"),
-                  deForest As New System.DirectoryServices.DirectoryEntry(),
                   deContainer As New System.DirectoryServices.DirectoryEntry
                 deContainer.Path = "LDAP://CN=Partitions,CN=Configuration," & rootDSE.Properties("defaultNamingContext").Value
                 Dim deChild As DirectoryEntry
